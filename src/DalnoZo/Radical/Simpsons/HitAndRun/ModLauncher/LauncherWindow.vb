@@ -222,13 +222,13 @@ Public Class LauncherWindow
             If Category Is NoneCategory Then
                 Return [Mod].RequiredHacks.Count < 1
             Else
-                Return [Mod].HasRequiredHack(Category.Name)
+                Return [Mod].RequiresHack(Category.Name)
             End If
         End Function
         Public Overrides Sub AddNamedCategories(ByVal Launcher As Launcher)
             For Each LoadedModPair As KeyValuePair(Of String, Launcher.Mod) In Launcher.LoadedMods
                 For Each RequiredHack As Launcher.Hack In LoadedModPair.Value.RequiredHacks
-                    AddNamedCategory(RequiredHack.Name, RequiredHack.Title)
+                    AddNamedCategory(RequiredHack.InternalName, RequiredHack.Title)
                 Next
             Next
         End Sub
@@ -379,6 +379,23 @@ Public Class LauncherWindow
         ComboBox1.Items.Clear()
     End Sub
     Public Sub LoadModsAndHacks()
+        LoadModsAndHacks(Launcher)
+        ' The lock keeps ComboBox1 and ComboBox2 changes made during the rebuild from being saved
+        ' or triggering extra rebuilds.
+        UpdateLock.Lock()
+        For Each CategoryType As CategoryType In CategoryTypes
+            CategoryType.AddNamedCategories(Launcher)
+        Next
+        UpdateCategories()
+        OnEnabledModsChanged()
+        UpdateLock.Unlock()
+        UpdateScreenshotsButtonEnabled()
+    End Sub
+    ''' <summary>
+    ''' Loads the hacks and mods from the settings and folders into the launcher, and shows the
+    ''' errors. MainWindow loads its launcher through this too.
+    ''' </summary>
+    Public Shared Sub LoadModsAndHacks(ByVal Launcher As Launcher)
         Dim Errors As New List(Of String)
         Dim Dirs As String()
         Dim ModsToLoad As New List(Of Launcher.ModToLoad)
@@ -412,16 +429,6 @@ Public Class LauncherWindow
                 TaskMessage.TaskMessageButtons.OK, "The following errors occurred when attempting to load hacks and mods:" & ControlChars.NewLine & _
                 ControlChars.NewLine & Join(Errors.ToArray(), ControlChars.NewLine), Nothing, False, False)
         End If
-        ' The lock keeps ComboBox1 and ComboBox2 changes made during the rebuild from being saved
-        ' or triggering extra rebuilds.
-        UpdateLock.Lock()
-        For Each CategoryType As CategoryType In CategoryTypes
-            CategoryType.AddNamedCategories(Launcher)
-        Next
-        UpdateCategories()
-        OnEnabledModsChanged()
-        UpdateLock.Unlock()
-        UpdateScreenshotsButtonEnabled()
     End Sub
     Public Sub UpdateModsListEnabled()
         SplitContainer1.Enabled = CheckBox1.Checked
@@ -614,7 +621,7 @@ Public Class LauncherWindow
                     If Not Categories.Contains(Category, StringComparer.OrdinalIgnoreCase) Then Categories.Add(Category)
                 Next
                 For Each RequiredHack As Launcher.Hack In SelectedMod.RequiredHacks
-                    If Not RequiredHacks.ContainsKey(RequiredHack.Name) Then RequiredHacks.Add(RequiredHack.Name, RequiredHack)
+                    If Not RequiredHacks.ContainsKey(RequiredHack.InternalName) Then RequiredHacks.Add(RequiredHack.InternalName, RequiredHack)
                 Next
             Next
             If Authors.Count > 0 Then

@@ -725,6 +725,95 @@ Partial Class MainWindow
     End Class
 
 #End Region
+#Region "Non-mods"
+
+    ''' <summary>
+    ''' Inherits Category directly, since ModCategory leaves these entries out.
+    ''' </summary>
+    Public Class NonModsCategory
+        Inherits Category
+
+#Region "IsAffectedByHidden"
+
+        Public Overrides Function IsAffectedByHidden() As Boolean
+
+            Return (True)
+
+        End Function
+
+#End Region
+#Region "Constructor"
+
+        Public Sub New(Page As ModsPage)
+
+            MyBase.New("Non-mods", LanguageLocalisation.Apply("Non-mods"), False, Page)
+
+        End Sub
+
+#End Region
+#Region "IsModInSubCategory"
+
+        Public Overrides Function IsModInSubCategory([Mod] As [Mod], Category As Category.SubCategory) As Boolean
+
+            If Not (Me.Page.IsModOnPage([Mod])) Then Return (False)
+            Return (Not ([Mod].Mod)) AndAlso (Not (DirectCast([Mod].Tag, ModTag).Hidden))
+
+        End Function
+
+#End Region
+#Region "AreNonModHacks"
+
+        Public Overrides Function AreNonModHacks() As Boolean
+
+            Return (True)
+
+        End Function
+
+#End Region
+
+    End Class
+
+#End Region
+#Region "Frameworks"
+
+    ''' <summary>
+    ''' Inherits Category directly, since ModCategory leaves these entries out.
+    ''' </summary>
+    Public Class FrameworksCategory
+        Inherits Category
+
+#Region "IsAffectedByHidden"
+
+        Public Overrides Function IsAffectedByHidden() As Boolean
+
+            Return (True)
+
+        End Function
+
+#End Region
+#Region "Constructor"
+
+        Public Sub New(Page As ModsPage)
+
+            MyBase.New("Frameworks", LanguageLocalisation.Apply("Frameworks"), False, Page)
+
+        End Sub
+
+#End Region
+#Region "IsModInSubCategory"
+
+        Public Overrides Function IsModInSubCategory([Mod] As [Mod], Category As Category.SubCategory) As Boolean
+
+            If Not (Me.Page.IsModOnPage([Mod])) Then Return (False)
+            Return ([Mod].Framework) AndAlso (Not (DirectCast([Mod].Tag, ModTag).Hidden))
+
+        End Function
+
+#End Region
+
+    End Class
+
+#End Region
 #Region "Enabled"
 
     Public Class EnabledCategory
@@ -964,6 +1053,31 @@ Partial Class MainWindow
 
             ' Every member is disabled, so sorting by enabled would change nothing.
             Return (False)
+
+        End Function
+
+#End Region
+
+    End Class
+
+#End Region
+#Region "Defaults"
+
+    Public Class DefaultsCategory
+        Inherits NonHiddenModCategory
+
+        Public Sub New(Page As ModsPage)
+
+            MyBase.New("Defaults", LanguageLocalisation.Apply("Defaults"), False, Page)
+
+        End Sub
+
+#Region "IsModInSubCategory"
+
+        Public Overrides Function IsModInSubCategory([Mod] As [Mod], Category As SubCategory) As Boolean
+
+            If Not (MyBase.IsModInSubCategory([Mod], Category)) Then Return (False)
+            Return ([Mod].Default)
 
         End Function
 
@@ -1257,6 +1371,150 @@ Partial Class MainWindow
         Inherits NonHiddenModCategory
 
         Private NoneSubCategory As SubCategory
+
+        Public Sub New(Page As ModsPage)
+
+            MyBase.New("Required Framework", LanguageLocalisation.Apply("Required Framework"), True, Page)
+
+            NoneSubCategory = AddHardCodedSubCategory("None", LanguageLocalisation.Apply("None"), False)
+
+        End Sub
+
+        Public Overrides Function IsModInSubCategory([Mod] As [Mod], Category As SubCategory) As Boolean
+
+            If Not (MyBase.IsModInSubCategory([Mod], Category)) Then Return (False)
+            If (Category Is NoneSubCategory) Then
+                Return ([Mod].RequiredFrameworks.Count < 1)
+            Else
+                Return ([Mod].RequiredFrameworks.Contains(Category.Name))
+            End If
+
+        End Function
+
+        Public Overrides Sub AddNamedSubCategories(Launcher As Launcher)
+
+            For Each Mod1 In Launcher.LoadedMods
+
+                If Not (Me.Page.IsModOnPage(Mod1.Value)) Then Continue For
+
+                For Each RequiredFramework1 In Mod1.Value.RequiredFrameworks
+
+                    AddNamedSubCategory(RequiredFramework1, Util.GetRequiredModDisplayName(Launcher, RequiredFramework1))
+
+                Next
+
+            Next
+
+        End Sub
+
+    End Class
+
+#End Region
+#Region "Compiled"
+
+    Public Class CompiledCategory
+        Inherits NonHiddenModCategory
+
+        Public Sub New(Page As ModsPage)
+
+            MyBase.New("Compiled", LanguageLocalisation.Apply("Compiled"), False, Page)
+
+        End Sub
+
+#Region "IsModInSubCategory"
+
+        Public Overrides Function IsModInSubCategory([Mod] As [Mod], Category As SubCategory) As Boolean
+
+            If Not (MyBase.IsModInSubCategory([Mod], Category)) Then Return (False)
+            Return ([Mod].Compiled)
+
+        End Function
+
+#End Region
+
+    End Class
+
+#End Region
+#Region "Configurable"
+
+    Public Class ConfigurableCategory
+        Inherits NonHiddenModCategory
+
+        Public Sub New(Page As ModsPage)
+
+            MyBase.New("Configurable", LanguageLocalisation.Apply("Configurable"), False, Page)
+
+        End Sub
+
+#Region "IsModInSubCategory"
+
+        Public Overrides Function IsModInSubCategory([Mod] As [Mod], Category As SubCategory) As Boolean
+
+            If Not (MyBase.IsModInSubCategory([Mod], Category)) Then Return (False)
+            Return ([Mod].Configurable)
+
+        End Function
+
+#End Region
+
+    End Class
+
+#End Region
+#Region "Descriptionless Hacks"
+
+    Public Class DescriptionlessHacksCategory
+        Inherits NonHiddenModCategory
+
+        Public Sub New(Page As ModsPage)
+
+            MyBase.New("Descriptionless Hacks", LanguageLocalisation.Apply("Descriptionless Hacks"), False, Page)
+
+        End Sub
+
+#Region "IsModInSubCategory"
+
+        Public Overrides Function IsModInSubCategory([Mod] As [Mod], Category As SubCategory) As Boolean
+
+            If Not (MyBase.IsModInSubCategory([Mod], Category)) Then Return (False)
+            Return (([Mod].Hack IsNot Nothing) AndAlso ([Mod].Description Is Nothing))
+
+        End Function
+
+#End Region
+#Region "AreHacks"
+
+        Public Overrides Function AreHacks() As Boolean
+
+            Return (True)
+
+        End Function
+
+#End Region
+
+    End Class
+
+#End Region
+#Region "Hidden"
+
+    Public Class HiddenCategory
+        Inherits ModCategory
+
+        Public Sub New(Page As ModsPage)
+
+            MyBase.New("Hidden", LanguageLocalisation.Apply("Hidden"), False, Page)
+
+        End Sub
+
+#Region "IsModInSubCategory"
+
+        Public Overrides Function IsModInSubCategory([Mod] As [Mod], Category As SubCategory) As Boolean
+
+            If Not (MyBase.IsModInSubCategory([Mod], Category)) Then Return (False)
+            Return (DirectCast([Mod].Tag, ModTag).Hidden)
+
+        End Function
+
+#End Region
 
     End Class
 

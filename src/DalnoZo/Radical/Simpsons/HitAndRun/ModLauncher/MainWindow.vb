@@ -39,11 +39,11 @@ Partial Class MainWindow
     Private UnreleasedPage As ModsPage
     Private Pages As New List(Of Page)
     ''' <summary>
-    ''' Each sorter receives the form before InitializeComponent has run, so a sorter constructor
-    ''' must not touch the form's controls.
+    ''' The order must match the list columns Title, Version, Modified Date, because ColumnClick
+    ''' indexes this array by the column.
     ''' </summary>
-    Private ItemSorters As ItemSorter() = {
-        New TitleItemSorter(Me), New VersionItemSorter(Me), New ModifiedDateItemSorter(Me)
+    Private ItemSorters As LauncherWindow.ItemSorter() = {
+        New LauncherWindow.TitleItemSorter, New LauncherWindow.VersionItemSorter, New LauncherWindow.ModifiedDateItemSorter
     }
     Private UpdateChecker As UpdateChecker
     Private UpdateLock5 As New UpdateLock(0)
@@ -259,5 +259,67 @@ Partial Class MainWindow
     <DllImport("ntdll.dll", EntryPoint:="wine_get_version")>
     Private Shared Function wine_get_version() As IntPtr
     End Function
+
+    #Region "Field types"
+
+    <StructLayout(LayoutKind.Sequential)>
+    Private Structure DEVMODE
+        <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=32)> Public dmDeviceName As String
+        Public dmSpecVersion As Short
+        Public dmDriverVersion As Short
+        Public dmSize As Short
+        Public dmDriverExtra As Short
+        Public dmFields As Integer
+        Public dmPositionX As Integer
+        Public dmPositionY As Integer
+        Public dmDisplayOrientation As Integer
+        Public dmDisplayFixedOutput As Integer
+        Public dmColor As Short
+        Public dmDuplex As Short
+        Public dmYResolution As Short
+        Public dmTTOption As Short
+        Public dmCollate As Short
+        <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=32)> Public dmFormName As String
+        Public dmLogPixels As Short
+        Public dmBitsPerPel As Integer
+        Public dmPelsWidth As Integer
+        Public dmPelsHeight As Integer
+        Public dmDisplayFlags As Integer
+        Public dmDisplayFrequency As Integer
+        Public dmICMMethod As Integer
+        Public dmICMIntent As Integer
+        Public dmMediaType As Integer
+        Public dmDitherType As Integer
+        Public dmReserved1 As Integer
+        Public dmReserved2 As Integer
+        Public dmPanningWidth As Integer
+        Public dmPanningHeight As Integer
+    End Structure
+
+    <StructLayout(LayoutKind.Sequential)>
+    Private Structure LVBKIMAGE
+        Public ulFlags As Integer
+        Public hbm As IntPtr
+        <MarshalAs(UnmanagedType.LPWStr)> Public pszImage As String
+        Public cchImageMax As Integer
+        Public xOffsetPercent As Integer
+        Public yOffsetPercent As Integer
+    End Structure
+
+    Private Class Resolution
+        Public Width, Height As Integer
+    End Class
+
+    Private Class OldControlText
+        Public Text As String
+    End Class
+
+    Private Enum LoggingFileModes
+        Overwrite
+        Append
+    End Enum
+
+#End Region
+
 End Class
 End Namespace
