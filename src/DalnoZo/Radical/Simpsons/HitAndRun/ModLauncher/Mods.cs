@@ -8,7 +8,7 @@ using System.Runtime.CompilerServices;
 using System.Windows.Forms;
 using Microsoft.VisualBasic.CompilerServices;
 using Util = DalnoZo.Radical.Simpsons.HitAndRun.ModLauncherSupport.Util;
-using LauncherSettings = DalnoZo.Radical.Simpsons.HitAndRun.ModLauncherSupport.Util.LauncherSettings;
+using static DalnoZo.Radical.Simpsons.HitAndRun.ModLauncherSupport.Util;
 namespace DalnoZo.Radical.Simpsons.HitAndRun.ModLauncher
 {
 	/// <summary>
