@@ -29,14 +29,20 @@ Namespace DalnoZo.Radical
         Private Sub CloseSection(ByVal SectionKey As RegistryKey)
             If SectionKey IsNot Nothing AndAlso SectionKey IsNot Key Then SectionKey.Close()
         End Sub
-        Private Function GetValue(ByVal Section As String, ByVal Name As String) As Object
+        ''' <summary>
+        ''' Reads from the section's key, or gives Missing where the section does not exist.
+        ''' </summary>
+        Private Function ReadSection(Of T)(ByVal Section As String, ByVal Read As Func(Of RegistryKey, T), ByVal Missing As T) As T
             Dim SectionKey As RegistryKey = OpenSection(Section, False)
-            If SectionKey Is Nothing Then Return Nothing
+            If SectionKey Is Nothing Then Return Missing
             Try
-                Return SectionKey.GetValue(Name)
+                Return Read(SectionKey)
             Finally
                 CloseSection(SectionKey)
             End Try
+        End Function
+        Private Function GetValue(ByVal Section As String, ByVal Name As String) As Object
+            Return ReadSection(Section, Function(SectionKey) SectionKey.GetValue(Name), Nothing)
         End Function
         Private Sub SetValue(ByVal Section As String, ByVal Name As String, ByVal Value As Object, ByVal Kind As RegistryValueKind)
             Dim SectionKey As RegistryKey = OpenSection(Section, True)
@@ -84,27 +90,13 @@ Namespace DalnoZo.Radical
             CloseSection(OpenSection(Section, True))
         End Sub
         Public Function GetValueNames(ByVal Section As String) As String()
-            Dim SectionKey As RegistryKey = OpenSection(Section, False)
-            If SectionKey Is Nothing Then Return New String() {}
-            Try
-                Return SectionKey.GetValueNames()
-            Finally
-                CloseSection(SectionKey)
-            End Try
+            Return ReadSection(Section, Function(SectionKey) SectionKey.GetValueNames(), New String() {})
         End Function
         Public Function GetKeyNames(ByVal Section As String) As String()
-            Dim SectionKey As RegistryKey = OpenSection(Section, False)
-            If SectionKey Is Nothing Then Return New String() {}
-            Try
-                Return SectionKey.GetSubKeyNames()
-            Finally
-                CloseSection(SectionKey)
-            End Try
+            Return ReadSection(Section, Function(SectionKey) SectionKey.GetSubKeyNames(), New String() {})
         End Function
         Public Function KeyExists(ByVal Section As String) As Boolean
-            Dim SectionKey As RegistryKey = OpenSection(Section, False)
-            CloseSection(SectionKey)
-            Return SectionKey IsNot Nothing
+            Return ReadSection(Section, Function(SectionKey) True, False)
         End Function
         Public Sub Delete(ByVal Section As String)
             Key.DeleteSubKeyTree(Section, False)

@@ -235,22 +235,25 @@ Namespace DalnoZo.Radical.Simpsons.HitAndRun.ModLauncherSupport
         ''' Queues each sub-folder of the folder that holds a Meta.ini, by name.
         ''' </summary>
         Public Sub GetModsToLoad(ByVal Folder As String, ByVal ModsToLoad As List(Of ModToLoad))
-            If Not Directory.Exists(Folder) Then Return
-            Dim ModPaths As String() = Directory.GetDirectories(Folder)
-            Array.Sort(ModPaths, StringComparer.OrdinalIgnoreCase)
-            For Each ModPath As String In ModPaths
+            For Each ModPath As String In GetSubFolders(Folder)
                 If File.Exists(ModPath & "\Meta.ini") Then ModsToLoad.Add(New ModToLoad(IO.Path.GetFileName(ModPath), ModPath))
             Next
         End Sub
+        ''' <summary>
+        ''' The folder's sub-folders by name, or none where the folder does not exist.
+        ''' </summary>
+        Private Shared Function GetSubFolders(ByVal Folder As String) As String()
+            If Not Directory.Exists(Folder) Then Return New String() {}
+            Dim SubFolders As String() = Directory.GetDirectories(Folder)
+            Array.Sort(SubFolders, StringComparer.OrdinalIgnoreCase)
+            Return SubFolders
+        End Function
         ''' <summary>
         ''' Loads each sub-folder as a hack, and lists it in LoadedMods too, as a mod whose Hack is
         ''' set.
         ''' </summary>
         Public Sub LoadHacks(ByVal Folder As String, ByVal Errors As List(Of String))
-            If Not Directory.Exists(Folder) Then Return
-            Dim HackPaths As String() = Directory.GetDirectories(Folder)
-            Array.Sort(HackPaths, StringComparer.OrdinalIgnoreCase)
-            For Each HackPath As String In HackPaths
+            For Each HackPath As String In GetSubFolders(Folder)
                 Dim Name As String = IO.Path.GetFileName(HackPath)
                 If Not CanLoad("hack", Name, HackPath, Errors) Then Continue For
                 Dim Hack As New Hack(Name, HackPath)
