@@ -166,7 +166,7 @@ Namespace DalnoZo.Radical.Simpsons.HitAndRun.ModLauncherSupport
                     Return New Bitmap(Icon, Width, Width)
                 End Using
             End Function
-            Public Function GetCompiledPath() As String
+            Private Function GetCompiledPath() As String
                 Return Path & ".zip"
             End Function
             Public Function Compiled() As Boolean
@@ -182,7 +182,7 @@ Namespace DalnoZo.Radical.Simpsons.HitAndRun.ModLauncherSupport
             ''' <summary>
             ''' The files' paths relative to the folder, less Meta.ini and the icon.
             ''' </summary>
-            Public Function GetFiles() As List(Of String)
+            Friend Function GetFiles() As List(Of String)
                 Dim Files As New List(Of String)
                 For Each FilePath As String In Directory.GetFiles(Path, "*", SearchOption.AllDirectories)
                     Dim RelativePath As String = FilePath.Substring(Path.Length + 1)
