@@ -340,10 +340,7 @@ Public Class LauncherWindow
     Public Function GetScreenshotsPath(ByVal Create As Boolean) As String
         ' The screenshots folder is offered only when a hack named "Screenshots" is loaded.
         ' Otherwise Nothing is passed to Launch.
-        If Not Launcher.LoadedHacks.ContainsKey("Screenshots") Then Return Nothing
-        Dim ScreenshotsDirectory As String = Util.GetUserDataPath() & "\Screenshots"
-        If Create Then IO.Directory.CreateDirectory(ScreenshotsDirectory)
-        Return ScreenshotsDirectory
+        Return Launcher.GetHackFolder("Screenshots", Create)
     End Function
     Public Sub UpdateScreenshotsButtonEnabled()
         ScreenshotsToolStripMenuItem.Enabled = GetScreenshotsPath(False) IsNot Nothing

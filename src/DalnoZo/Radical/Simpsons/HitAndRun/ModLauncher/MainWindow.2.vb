@@ -197,12 +197,7 @@ Partial Friend Class MainWindow
         If Not (Util.BrowseForGame(False, GamePath, GameEXEPath, My.Application.ApplicationContext, My.Application.Info)) Then Return
 
         ' The Screenshots folder is passed only while the "Screenshots" hack is loaded.
-        Dim ScreenshotsPath As String = Nothing
-        If (Launcher.LoadedHacks.ContainsKey("Screenshots")) Then
-            ScreenshotsPath = Util.GetUserDataPath() & "\Screenshots"
-            IO.Directory.CreateDirectory(ScreenshotsPath)
-        End If
-
+        Dim ScreenshotsPath = Launcher.GetHackFolder("Screenshots", True)
         Try
             Launcher.Launch(GamePath, GameEXEPath, ScreenshotsPath)
         Catch Ex As Exception

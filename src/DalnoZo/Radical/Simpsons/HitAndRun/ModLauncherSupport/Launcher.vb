@@ -322,14 +322,17 @@ Namespace DalnoZo.Radical.Simpsons.HitAndRun.ModLauncherSupport
             Return ConflictingMods.ToArray()
         End Function
         ''' <summary>
-        ''' The saved games go to the user data folder while the "Saved Games" hack is loaded;
-        ''' otherwise Nothing.
+        ''' The user data folder named after the hack while that hack is loaded, as the Screenshots
+        ''' and Saved Games folders are; otherwise Nothing.
         ''' </summary>
+        Public Function GetHackFolder(ByVal HackName As String, ByVal Create As Boolean) As String
+            If Not LoadedHacks.ContainsKey(HackName) Then Return Nothing
+            Dim HackFolder As String = Util.GetUserDataPath() & "\" & HackName
+            If Create Then Directory.CreateDirectory(HackFolder)
+            Return HackFolder
+        End Function
         Public Function GetCustomSavedGamesFolder(ByVal Create As Boolean) As String
-            If Not LoadedHacks.ContainsKey("Saved Games") Then Return Nothing
-            Dim SavedGamesFolder As String = Util.GetUserDataPath() & "\Saved Games"
-            If Create Then Directory.CreateDirectory(SavedGamesFolder)
-            Return SavedGamesFolder
+            Return GetHackFolder("Saved Games", Create)
         End Function
         ''' <summary>
         ''' Starts the game in GamePath with each enabled hack and each hack an enabled mod requires,
