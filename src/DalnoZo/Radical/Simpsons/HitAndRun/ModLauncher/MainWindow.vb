@@ -260,7 +260,7 @@ Partial Class MainWindow
     Private Shared Function wine_get_version() As IntPtr
     End Function
 
-    #Region "Field types"
+#Region "Field types"
 
     <StructLayout(LayoutKind.Sequential)>
     Private Structure DEVMODE
