@@ -69,7 +69,9 @@ Public Class ConfigurationsTests
             Assert.True(Processed)
             Assert.Equal("launches=1", Body)
             Assert.Equal("POST", Context.Request.HttpMethod)
-            Assert.Equal("Launcher/1.0 (Windows NT " & Environment.OSVersion.Version.Major & "." & Environment.OSVersion.Version.Minor & "; Win64; x64)",
+            ' The architecture token is there only where the operating system is x64 (none on Arm).
+            Dim Architecture As String = If(Runtime.InteropServices.RuntimeInformation.OSArchitecture = Runtime.InteropServices.Architecture.X64, "; Win64; x64", "")
+            Assert.Equal("Launcher/1.0 (Windows NT " & Environment.OSVersion.Version.Major & "." & Environment.OSVersion.Version.Minor & Architecture & ")",
                          Context.Request.UserAgent)
         End Using
     End Sub
