@@ -11,8 +11,8 @@
 
 typedef struct {
     uint32_t dwOSVersionInfoSize, dwMajorVersion, dwMinorVersion, dwBuildNumber, dwPlatformId;
-    char szCSDVersion[128];
-} OSVERSIONINFO;
+    uint16_t szCSDVersion[128];
+} OSVERSIONINFOW;
 
 typedef struct {
     uint16_t wProcessorArchitecture, wReserved;
@@ -23,17 +23,20 @@ typedef struct {
     uint16_t wProcessorLevel, wProcessorRevision;
 } SYSTEM_INFO;
 
-/* The kernel's release, such as "6.1.0", gives the major, minor and build numbers. */
-void RtlGetVersion(OSVERSIONINFO *Info)
+/* The kernel's release, such as "6.1.0", gives the major, minor and build numbers. A size other
+   than the wide structure's is refused with STATUS_INVALID_PARAMETER, and nothing is filled. */
+int32_t RtlGetVersion(OSVERSIONINFOW *Info)
 {
     struct utsname Name;
     char *Next;
+    if (Info->dwOSVersionInfoSize != sizeof *Info) return (int32_t)0xC000000D;
     uname(&Name);
     Info->dwMajorVersion = strtoul(Name.release, &Next, 10);
     Info->dwMinorVersion = *Next == '.' ? strtoul(Next + 1, &Next, 10) : 0;
     Info->dwBuildNumber = *Next == '.' ? strtoul(Next + 1, NULL, 10) : 0;
     Info->dwPlatformId = 2;
-    Info->szCSDVersion[0] = '\0';
+    memset(Info->szCSDVersion, 0, sizeof Info->szCSDVersion);
+    return 0;
 }
 
 /* The machine's name gives the architecture: 9 for x64, 6 for IA64, else 0. */

@@ -5,7 +5,7 @@ Imports System.Runtime.InteropServices
 
 Namespace DalnoZo.Radical.Simpsons.HitAndRun.ModLauncher
 Public Class UsageStatistics
-  <StructLayout(LayoutKind.Sequential)> Private Structure OSVERSIONINFOW
+  <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Unicode)> Private Structure OSVERSIONINFOW
     Dim dwOSVersionInfoSize As UInteger
     Dim dwMajorVersion As UInteger
     Dim dwMinorVersion As UInteger
