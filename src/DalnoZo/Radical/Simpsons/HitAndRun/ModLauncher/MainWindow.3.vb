@@ -1101,7 +1101,7 @@ Partial Class MainWindow
 
             MyBase.New("Category", LanguageLocalisation.Apply("Category"), True, Page)
 
-            MiscellaneousSubCategory = AddHardCodedSubCategory("Miscellaneous", "Miscellaneous", True)
+            MiscellaneousSubCategory = AddHardCodedSubCategory("Miscellaneous", LanguageLocalisation.Apply("Miscellaneous"), True)
 
         End Sub
 
