@@ -956,8 +956,8 @@ Public Class LauncherWindow
 
     Private Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown
         If e.Control AndAlso e.KeyCode = Keys.A Then
-            For Each Mod_ As ListViewItem In ListView1.Items
-                Mod_.Selected = True
+            For Each Item As ListViewItem In ListView1.Items
+                Item.Selected = True
             Next
         End If
     End Sub

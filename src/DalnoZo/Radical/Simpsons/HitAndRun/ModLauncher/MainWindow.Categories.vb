@@ -140,11 +140,11 @@ Partial Class MainWindow
             ' A mods page takes every General mod, plus any mod that is neither a setting nor a
             ' developer mod. A General mod that is also a setting can therefore appear on both a
             ' mods page and a settings page.
-            If (Me.Mods) AndAlso (([Mod].General) OrElse (Not ([Mod].Setting2) AndAlso Not ([Mod].Developer))) Then
+            If (Me.Mods) AndAlso (([Mod].General) OrElse (Not ([Mod].Setting) AndAlso Not ([Mod].Developer))) Then
                 Return (True)
             End If
 
-            If (Me.Settings) AndAlso ([Mod].Setting2) Then
+            If (Me.Settings) AndAlso ([Mod].Setting) Then
                 Return (True)
             ElseIf (Me.Developer) AndAlso ([Mod].Developer) Then
                 Return (True)

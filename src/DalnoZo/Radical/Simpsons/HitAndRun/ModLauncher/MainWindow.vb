@@ -251,7 +251,7 @@ Partial Class MainWindow
     ''' <summary>
     ''' Nothing until the Wine check has run once; after that it caches the answer for every window.
     ''' </summary>
-    Private Shared IsWine3 As Boolean? = Nothing
+    Private Shared IsWine As Boolean? = Nothing
     ''' <summary>
     ''' This export exists only in Wine's ntdll. On Windows, calling it throws
     ''' EntryPointNotFoundException, so callers must catch that to detect Windows.

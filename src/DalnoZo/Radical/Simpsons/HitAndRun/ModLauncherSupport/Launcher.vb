@@ -105,7 +105,7 @@ Namespace DalnoZo.Radical.Simpsons.HitAndRun.ModLauncherSupport
             Public OptionalHackNames As List(Of String)
             Public RequiredHacks As New List(Of Hack)
             Public RequiredMods As List(Of String)
-            Public Main, Framework, Developer, Setting2, General, [Mod], [Default], Configurable As Boolean
+            Public Main, Framework, Developer, Setting, General, [Mod], [Default], Configurable As Boolean
             Public DateModified As Date?
             Public Sub New(ByVal Launcher As Launcher, ByVal Name As String, ByVal Path As String, ByVal Hack As Hack)
                 MyBase.New(Name, Path)
@@ -119,7 +119,7 @@ Namespace DalnoZo.Radical.Simpsons.HitAndRun.ModLauncherSupport
                 Main = GetMetaBoolean("Main", False)
                 Framework = GetMetaBoolean("Framework", False)
                 Developer = GetMetaBoolean("Developer", False)
-                Setting2 = GetMetaBoolean("Setting", False)
+                Setting = GetMetaBoolean("Setting", False)
                 General = GetMetaBoolean("General", False)
                 [Mod] = GetMetaBoolean("Mod", True)
                 [Default] = GetMetaBoolean("Default", False)
