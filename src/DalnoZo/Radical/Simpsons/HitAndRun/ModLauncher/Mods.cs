@@ -6,7 +6,6 @@ using System.Drawing;
 using System.Linq;
 using System.Runtime.CompilerServices;
 using System.Windows.Forms;
-using Microsoft.VisualBasic.CompilerServices;
 using Util = DalnoZo.Radical.Simpsons.HitAndRun.ModLauncherSupport.Util;
 using static DalnoZo.Radical.Simpsons.HitAndRun.ModLauncherSupport.Util;
 namespace DalnoZo.Radical.Simpsons.HitAndRun.ModLauncher
@@ -755,16 +754,14 @@ namespace DalnoZo.Radical.Simpsons.HitAndRun.ModLauncher
 		/// key.
 		/// </summary>
 		public void Save() {
-            string[] list = LauncherSettings.GetValueNames("Mods");
-            foreach (string key in list)
+            string[] names = LauncherSettings.GetValueNames("Mods");
+            foreach (string key in names)
             {
-                string data = LauncherSettings.GetString("Mods", key);
                 LauncherSettings.Delete("Mods", key);
             }
-            string[] list_ = LauncherSettings.GetValueNames("Mods\\Disabled");
-            foreach (string key in list_)
+            string[] disabledNames = LauncherSettings.GetValueNames("Mods\\Disabled");
+            foreach (string key in disabledNames)
             {
-                string data = LauncherSettings.GetString("Mods\\Disabled", key);
                 LauncherSettings.Delete("Mods\\Disabled", key);
             }
             foreach (KeyValuePair<string, Mod> pair in this.ModList)
@@ -790,15 +787,15 @@ namespace DalnoZo.Radical.Simpsons.HitAndRun.ModLauncher
 
 		private void Mods_Load(object sender, EventArgs e)
 		{
-			string[] list = LauncherSettings.GetValueNames("Mods");
-			foreach (string key in list)
+			string[] names = LauncherSettings.GetValueNames("Mods");
+			foreach (string key in names)
 			{
 				string path = LauncherSettings.GetString("Mods", key);
 				this.ModList.Add(key, new Mod(key, path, false));
 				this.ListBox1.Items.Add(key);
 			}
-			string[] list_ = LauncherSettings.GetValueNames("Mods\\Disabled");
-			foreach (string key in list_)
+			string[] disabledNames = LauncherSettings.GetValueNames("Mods\\Disabled");
+			foreach (string key in disabledNames)
 			{
 				string path = LauncherSettings.GetString("Mods\\Disabled", key);
 				// ModList is keyed by name across both keys; a name present under both "Mods" and
@@ -909,7 +906,6 @@ namespace DalnoZo.Radical.Simpsons.HitAndRun.ModLauncher
 			this.ModsFolders.Add(Path);
 		}
 
-		[MethodImpl(MethodImplOptions.NoOptimization | MethodImplOptions.NoInlining)]
 		private void Button3_Click(object sender, EventArgs e)
 		{
 			using (FolderBrowserDialog dialog = new FolderBrowserDialog())
@@ -924,11 +920,7 @@ namespace DalnoZo.Radical.Simpsons.HitAndRun.ModLauncher
 						break;
 					}
 					catch (Exception exception) {
-						// ProjectData error calls mirror Visual Basic's Err state around the
-						// handled exception.
-						ProjectData.SetProjectError(exception);
 						TaskMessage.Show(My.MyProject.Application.ApplicationContext, My.MyProject.Application.Info, TaskMessage.TaskMessageIcon.Error, TaskMessage.TaskMessageButtons.OK, exception.Message, null, false, false);
-						ProjectData.ClearProjectError();
 					}
 				}
 			}
