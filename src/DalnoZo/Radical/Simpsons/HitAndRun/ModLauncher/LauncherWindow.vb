@@ -437,7 +437,7 @@ Public Class LauncherWindow
         Launcher.Dispose()
     End Sub
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.Text = Me.Text & " " & Application.ProductVersion.ToString()
+        Me.Text = Me.Text & " " & Application.ProductVersion
         Util.DalnoZoSettings = New RegistrySettings("DalnoZo")
         Util.SharedSettings = New RegistrySettings(Util.DalnoZoSettings, "Meldara' Simpsons Hit & Run Tools")
         Util.LauncherSettings = New RegistrySettings(Util.SharedSettings, "Meldara' Simpsons Hit & Run Mod Launcher")
